@@ -40,6 +40,8 @@ Public Class CS
         stream.Write(bytes, 0, bytes.Length)
         stream.Write(footerbytes, 0, footerbytes.Length)
         stream.Close()
+        ' Reading the answer frees the connection for the next upload.
+        request.GetResponse().Close()
 
     End Sub
 

@@ -23,12 +23,12 @@ Public Class PTC
         End If
 
 
-        Blue.ImageLocation = "Data\Images\CheckBox\unchecked\cblue.png"
-        Red.ImageLocation = "Data\Images\CheckBox\Unchecked\Cred.png"
-        Yellow.ImageLocation = "Data\Images\CheckBox\Unchecked\Cyellow.png"
-        Green.ImageLocation = "Data\Images\CheckBox\Unchecked\CGreen.png"
+        Blue.ImageLocation = "Data/Images/CheckBox/Unchecked/Cblue.png"
+        Red.ImageLocation = "Data/Images/CheckBox/Unchecked/Cred.png"
+        Yellow.ImageLocation = "Data/Images/CheckBox/Unchecked/Cyellow.png"
+        Green.ImageLocation = "Data/Images/CheckBox/Unchecked/CGreen.png"
 
-        Me.BackgroundImage = Image.FromFile("Data\Images\BackGrounds\FormBackGround\FormBg.jpg", Me.ScaleChildren)
+        Me.BackgroundImage = Image.FromFile("Data/Images/BackGrounds/FormBackGround/FormBg.jpg", Me.ScaleChildren)
 
         Exit Sub
 1:
@@ -76,10 +76,10 @@ Public Class PTC
             Label1.Visible = True
         Else
             Status.Text = "Blue"
-            Blue.ImageLocation = "Data\Images\CheckBox\checked\CBlue.png"
-            Red.ImageLocation = "Data\Images\CheckBox\Unchecked\Cred.png"
-            Yellow.ImageLocation = "Data\Images\CheckBox\Unchecked\Cyellow.png"
-            Green.ImageLocation = "Data\Images\CheckBox\Unchecked\CGreen.png"
+            Blue.ImageLocation = "Data/Images/CheckBox/checked/Cblue.png"
+            Red.ImageLocation = "Data/Images/CheckBox/Unchecked/Cred.png"
+            Yellow.ImageLocation = "Data/Images/CheckBox/Unchecked/Cyellow.png"
+            Green.ImageLocation = "Data/Images/CheckBox/Unchecked/CGreen.png"
 
             Label1.Visible = False
         End If
@@ -125,7 +125,7 @@ Public Class PTC
             ' index and shows the error box.
             Dim yyy As BinaryReader = New BinaryReader(Stream.Null)
             Try
-                yyy = New BinaryReader(File.Open(GameDir & "\data\pal0-0.dat", FileMode.Open))
+                yyy = New BinaryReader(File.Open(GameDir & "/data/pal0-0.dat", FileMode.Open))
             Catch
             End Try
 
@@ -166,7 +166,7 @@ Public Class PTC
         Dim n As Integer
         For n = 0 To pal.Length - 1
             Try
-                xxx = New BinaryWriter(File.Open(GameDir & "\data\pal0-" & pal(n) & ".dat", FileMode.Open, FileAccess.ReadWrite))
+                xxx = New BinaryWriter(File.Open(GameDir & "/data/pal0-" & pal(n) & ".dat", FileMode.Open, FileAccess.ReadWrite))
             Catch
                 MessageBox.Show("Cannot open palette file")
                 Me.Close()
@@ -208,11 +208,11 @@ Public Class PTC
         Else
             ' Only the tribe selected before is switched back to its unchecked image, and then
             ' this one is checked.
-            If Status.Text = "Red" Then Red.ImageLocation = "Data\Images\CheckBox\Unchecked\Cred.png"
-            If Status.Text = "Yellow" Then Yellow.ImageLocation = "Data\Images\CheckBox\Unchecked\Cyellow.png"
-            If Status.Text = "Green" Then Green.ImageLocation = "Data\Images\CheckBox\Unchecked\CGreen.png"
+            If Status.Text = "Red" Then Red.ImageLocation = "Data/Images/CheckBox/Unchecked/Cred.png"
+            If Status.Text = "Yellow" Then Yellow.ImageLocation = "Data/Images/CheckBox/Unchecked/Cyellow.png"
+            If Status.Text = "Green" Then Green.ImageLocation = "Data/Images/CheckBox/Unchecked/CGreen.png"
 
-            Blue.ImageLocation = "Data\Images\CheckBox\checked\Cblue.png"
+            Blue.ImageLocation = "Data/Images/CheckBox/checked/Cblue.png"
             Status.Text = "Blue"
         End If
         Exit Sub
@@ -230,11 +230,11 @@ Public Class PTC
                 MakeQCol(24, c)
             End If
         Else
-            If Status.Text = "Blue" Then Blue.ImageLocation = "Data\Images\CheckBox\Unchecked\Cblue.png"
-            If Status.Text = "Yellow" Then Yellow.ImageLocation = "Data\Images\CheckBox\Unchecked\Cyellow.png"
-            If Status.Text = "Green" Then Green.ImageLocation = "Data\Images\CheckBox\Unchecked\CGreen.png"
+            If Status.Text = "Blue" Then Blue.ImageLocation = "Data/Images/CheckBox/Unchecked/Cblue.png"
+            If Status.Text = "Yellow" Then Yellow.ImageLocation = "Data/Images/CheckBox/Unchecked/Cyellow.png"
+            If Status.Text = "Green" Then Green.ImageLocation = "Data/Images/CheckBox/Unchecked/CGreen.png"
 
-            Red.ImageLocation = "Data\Images\CheckBox\checked\Cred.png"
+            Red.ImageLocation = "Data/Images/CheckBox/checked/Cred.png"
             Status.Text = "Red"
         End If
         Exit Sub
@@ -252,11 +252,11 @@ Public Class PTC
                 MakeQCol(16, c)
             End If
         Else
-            If Status.Text = "Blue" Then Blue.ImageLocation = "Data\Images\CheckBox\Unchecked\Cblue.png"
-            If Status.Text = "Red" Then Red.ImageLocation = "Data\Images\CheckBox\Unchecked\Cred.png"
-            If Status.Text = "Green" Then Green.ImageLocation = "Data\Images\CheckBox\Unchecked\CGreen.png"
+            If Status.Text = "Blue" Then Blue.ImageLocation = "Data/Images/CheckBox/Unchecked/Cblue.png"
+            If Status.Text = "Red" Then Red.ImageLocation = "Data/Images/CheckBox/Unchecked/Cred.png"
+            If Status.Text = "Green" Then Green.ImageLocation = "Data/Images/CheckBox/Unchecked/CGreen.png"
 
-            Yellow.ImageLocation = "Data\Images\CheckBox\checked\Cyellow.png"
+            Yellow.ImageLocation = "Data/Images/CheckBox/checked/Cyellow.png"
             Status.Text = "Yellow"
         End If
         Exit Sub
@@ -274,11 +274,11 @@ Public Class PTC
                 MakeQCol(8, c)
             End If
         Else
-            If Status.Text = "Blue" Then Blue.ImageLocation = "Data\Images\CheckBox\Unchecked\Cblue.png"
-            If Status.Text = "Red" Then Red.ImageLocation = "Data\Images\CheckBox\Unchecked\Cred.png"
-            If Status.Text = "Yellow" Then Yellow.ImageLocation = "Data\Images\CheckBox\Unchecked\Cyellow.png"
+            If Status.Text = "Blue" Then Blue.ImageLocation = "Data/Images/CheckBox/Unchecked/Cblue.png"
+            If Status.Text = "Red" Then Red.ImageLocation = "Data/Images/CheckBox/Unchecked/Cred.png"
+            If Status.Text = "Yellow" Then Yellow.ImageLocation = "Data/Images/CheckBox/Unchecked/Cyellow.png"
 
-            Green.ImageLocation = "Data\Images\CheckBox\checked\CGreen.png"
+            Green.ImageLocation = "Data/Images/CheckBox/checked/CGreen.png"
             Status.Text = "Green"
         End If
         Exit Sub
@@ -313,9 +313,9 @@ errhandler:
         GameDir = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Bullfrog Productions Ltd\Populous: The Beginning", "InstallPath", "")
         ' Yes starts D3DPopTB.exe and No starts PopTB.exe, and both get the /allres argument.
         If MessageBox.Show("Would You Like To Launch In Hardware?", "Launch Options", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-            Dim canvass = New AlexProcess(Process.Start(GameDir & "\D3DPopTB.exe", "/allres"))
+            Dim canvass = New AlexProcess(Process.Start(GameDir & "/D3DPopTB.exe", "/allres"))
         Else
-            Dim canvass = New AlexProcess(Process.Start(GameDir & "\PopTB.exe", "/allres"))
+            Dim canvass = New AlexProcess(Process.Start(GameDir & "/PopTB.exe", "/allres"))
         End If
         Exit Sub
 errhandler:
@@ -333,16 +333,16 @@ errhandler:
             If Status.Text = "Blue" Then
                 ' CopyDirectory with overwrite True replaces the game's files with the preset set.
                 ' A Status.Text other than the four tribe names copies nothing.
-                My.Computer.FileSystem.CopyDirectory("Data\Colors\Blue\", GameDir, True)
+                My.Computer.FileSystem.CopyDirectory("Data/Colors/Blue/", GameDir, True)
             Else
                 If Status.Text = "Red" Then
-                    My.Computer.FileSystem.CopyDirectory("Data\Colors\Red\", GameDir, True)
+                    My.Computer.FileSystem.CopyDirectory("Data/Colors/Red/", GameDir, True)
                 Else
                     If Status.Text = "Yellow" Then
-                        My.Computer.FileSystem.CopyDirectory("Data\Colors\Yellow\", GameDir, True)
+                        My.Computer.FileSystem.CopyDirectory("Data/Colors/Yellow/", GameDir, True)
                     Else
                         If Status.Text = "Green" Then
-                            My.Computer.FileSystem.CopyDirectory("Data\Colors\Green\", GameDir, True)
+                            My.Computer.FileSystem.CopyDirectory("Data/Colors/Green/", GameDir, True)
                         End If
 
                     End If

@@ -27,7 +27,7 @@ Public Class UploadMAP
         ' This blocks until MLG.exe exits, and the registry list is read only after that.
         process.WaitForExit()
         process.Close()
-        Dim _list As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\CytaFen\Mappack Tester\data", "list", "")
+        Dim _list As Object = CoreMM.ReadList()
         ' Contains on a string is a substring test, so "pack.zip" already counts as listed when
         ' "bigpack.zip" is in the list.
         If _list.Contains(safename) Then
@@ -104,6 +104,8 @@ ender:
         requestStream.Write(fileData, 0, fileData.Length)
         requestStream.Write(endBoundaryBytes, 0, endBoundaryBytes.Length)
         requestStream.Close()
+        ' Reading the answer frees the connection for the next upload.
+        request.GetResponse().Close()
 
         
 
