@@ -8,6 +8,10 @@ Module MLG
             list = New WebClient().DownloadString("http://mappacks.example/releases/Mappack_Tester/Data/mappack.txt")
         Catch e As WebException When TypeOf e.Response Is HttpWebResponse AndAlso CType(e.Response, HttpWebResponse).StatusCode = HttpStatusCode.NotFound
         End Try
-        Microsoft.Win32.Registry.SetValue("HKEY_CURRENT_USER\Software\CytaFen\Mappack Tester\data", "list", list)
+        ' Closing the key saves it at once; Mono would otherwise save it some seconds later, or never
+        ' once this program has ended.
+        Using data = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\CytaFen\Mappack Tester\data")
+            data.SetValue("list", list)
+        End Using
     End Sub
 End Module
