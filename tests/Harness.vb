@@ -43,8 +43,8 @@ Module Harness
             Try
                 Dim value = f()
                 If value IsNot Nothing AndAlso Not value.Equals(False) Then Return value
-            Catch ex As InvalidOperationException
-                ' the form list changed while it was read
+            Catch ex As Exception When TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is IOException
+                ' the form list changed while it was read, or a file is being written
             End Try
             If Date.Now > deadline Then Throw New TimeoutException()
             Threading.Thread.Sleep(100)

@@ -133,6 +133,7 @@ Public Class JobTests
         Next
         Click(ptc.Button2)
         Click(Find(Of Mappack_Tester.Confim)().Button1)
+        Assert.False(OnUi(Function() ptc.Enabled))
         Until(Function() OnUi(Function() ptc.Enabled AndAlso ptc.Text = "Populous Tribe Customizer 1.0"))
         Using backup = Ionic.Zip.ZipFile.Read("backup.dll")
             For Each s In Suffixes
