@@ -20,7 +20,8 @@ Public Class CoreMM
         irc.Listen()
         Exit Sub
 ender:
-        Invoke(New Action(Of Exception)(AddressOf ReportError), Err.GetException())
+        ' Once CoreMM is closed its handle is gone, and the listener ends quietly.
+        If IsHandleCreated Then Invoke(New Action(Of Exception)(AddressOf ReportError), Err.GetException())
     End Sub
 
     Private Sub ReportError(ByVal failure As Exception)
@@ -63,6 +64,8 @@ ender:
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        ' CS closes itself at load, after which Mono's Show throws on the disposed form.
+        On Error Resume Next
         CS.Show()
     End Sub
 

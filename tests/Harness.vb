@@ -10,10 +10,11 @@ Module Harness
     Private core As Mappack_Tester.CoreMM
     ' A child prints each dialog's message before it is answered, as the answer may end it.
     Private echo As Boolean
+    Private program As Threading.Thread
 
     Function Start() As Mappack_Tester.CoreMM
         If core Is Nothing Then
-            Dim program As New Threading.Thread(Sub() GetType(Mappack_Tester.CoreMM).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}))
+            program = New Threading.Thread(Sub() GetType(Mappack_Tester.CoreMM).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}))
             program.SetApartmentState(Threading.ApartmentState.STA)
             program.IsBackground = True
             program.Start()
@@ -33,13 +34,24 @@ Module Harness
 
     ''' <summary>Clicks c on the program's thread without waiting, as a click may open a dialog.</summary>
     Sub Click(c As Control)
-        core.BeginInvoke(New Action(Sub() GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})))
+        core.BeginInvoke(New Action(Sub()
+                                        Try
+                                            GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
+                                        Catch ex As TargetInvocationException
+                                            clickFailure = ex.InnerException
+                                        End Try
+                                    End Sub))
     End Sub
+
+    ' What a click's handler let out, where a user's click would end the program; Until throws it.
+    Private clickFailure As Exception
 
     ''' <summary>Waits up to 30 s for f to give something other than Nothing or False.</summary>
     Function Until(Of T)(f As Func(Of T)) As T
         Dim deadline = Date.Now.AddSeconds(30)
         Do
+            Dim failure = Threading.Interlocked.Exchange(clickFailure, Nothing)
+            If failure IsNot Nothing Then Throw New Exception("A click let out an exception.", failure)
             Try
                 Dim value = f()
                 If value IsNot Nothing AndAlso Not value.Equals(False) Then Return value
@@ -76,22 +88,26 @@ Module Harness
         Return Dialog("Open", Sub(box) box.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file)
     End Function
 
-    ''' <summary>Runs this program as a child, in folder with the environment given, and returns what it printed.</summary>
+    ''' <summary>Runs this program as a child, in folder with the environment given, and returns what it printed, once it ended well.</summary>
     Function Child(folder As String, scenario As String, Optional variable As String = "", Optional value As String = "") As String
         Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "MappackTester.Tests.exe") & """ " & scenario)
         start.WorkingDirectory = folder
         start.UseShellExecute = False
         start.RedirectStandardOutput = True
+        start.RedirectStandardError = True
         If variable <> "" Then start.EnvironmentVariables(variable) = value
         Using p = Process.Start(start)
-            Dim output = p.StandardOutput.ReadToEnd()
+            Dim errors = p.StandardError.ReadToEndAsync()
+            Dim output = p.StandardOutput.ReadToEnd() & errors.Result
             Assert.True(p.WaitForExit(60000))
             Assert.DoesNotContain("did not end", output)
+            Assert.DoesNotContain("FATAL", output)
+            Assert.Equal(0, p.ExitCode)
             Return output
         End Using
     End Function
 
-    ' The scenarios whose end is the program's End statement.
+    ' The scenarios that end the program: by its End statement, or by closing CoreMM.
     Sub Main(args As String())
         echo = True
         Start()
@@ -109,6 +125,11 @@ Module Harness
                 OnUi(Sub() report.TextBox1.Text = "Upload broke")
                 Click(report.Button1)
                 Dialog("OK")
+            Case "close"
+                ' Close sends the WM_CLOSE that the close button's WM_DELETE_WINDOW becomes.
+                OnUi(Sub() core.Close())
+                program.Join()
+                Return
         End Select
         Threading.Thread.Sleep(30000)
         Console.WriteLine("did not end")

@@ -86,10 +86,12 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Sub CleanServerStoresRestoreLevels()
+    Sub CleanServerStoresRestoreLevelsAndCoreMMGoesOn()
         File.WriteAllText(www & "mappack.txt", "some.zip")
         Click(core.Button4)
         Until(Function() File.ReadAllText(www & "mappack.txt") = "Restore Levels")
+        Click(core.Button3)
+        Until(Function() Items() = "Restore Levels")
     End Sub
 
     <Fact>
@@ -172,6 +174,11 @@ Public Class JobTests
         Click(ptc.Button3)
         Dialog("No")
         Until(Function() File.ReadAllText(log).EndsWith(vbCrLf & "PopTB.exe /allres" & vbCrLf))
+    End Sub
+
+    <Fact>
+    Sub ClosingCoreMMEndsTheProgramQuietly()
+        Child(Environment.CurrentDirectory, "close")
     End Sub
 
     <Fact>
