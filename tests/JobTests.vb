@@ -113,6 +113,8 @@ Public Class JobTests
         OnUi(Sub() ptc.CheckBox1.Checked = True)
         Click(ptc.Blue)
         Dialog("OK", Sub(box) ptc.ColorDialog1.Color = blue)
+        ' Blue's click ends after its dialog has gone; Red's click before that would share its dialog.
+        Until(Function() OnUi(Function() ptc.Blue.BackColor.ToArgb() = blue.ToArgb()))
         Click(ptc.Red)
         Dialog("OK", Sub(box) ptc.ColorDialog1.Color = red)
         Click(ptc.Button1)
