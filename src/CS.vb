@@ -34,12 +34,12 @@ Public Class CS
         request.ContentLength = headerbytes.Length + New System.IO.FileInfo(filePath).Length + footerbytes.Length
         request.Method = "POST"
 
-        Dim stream = request.GetRequestStream()
-        stream.Write(headerbytes, 0, headerbytes.Length)
-        Dim bytes = My.Computer.FileSystem.ReadAllBytes(filePath)
-        stream.Write(bytes, 0, bytes.Length)
-        stream.Write(footerbytes, 0, footerbytes.Length)
-        stream.Close()
+        Using stream = request.GetRequestStream()
+            stream.Write(headerbytes, 0, headerbytes.Length)
+            Dim bytes = My.Computer.FileSystem.ReadAllBytes(filePath)
+            stream.Write(bytes, 0, bytes.Length)
+            stream.Write(footerbytes, 0, footerbytes.Length)
+        End Using
         ' Reading the answer frees the connection for the next upload.
         request.GetResponse().Close()
 

@@ -20,14 +20,15 @@ Public Class Crash
         ' ends even if no mail was sent.
         On Error Resume Next
         Dim smtp As New System.Net.Mail.SmtpClient
-        smtp.Credentials = New System.Net.NetworkCredential("YOUR_SMTP_USER", "YOUR_SMTP_PASSWORD")
+        ' The mail account is read from the settings beside the program, not built into it.
+        smtp.Credentials = New System.Net.NetworkCredential(My.Settings.SmtpUser, My.Settings.SmtpPassword)
         smtp.Port = 2525
         smtp.Host = "mail.bugreports.example"
         smtp.EnableSsl = True
         mail = New System.Net.Mail.MailMessage
         mail.From = New System.Net.Mail.MailAddress("bugs@bugreports.example", "Multiplayer Mappack Tester V" & CoreMM.Version, System.Text.Encoding.UTF8)
         mail.To.Add("crashreports@bugreports.example")
-        mail.Subject = "MultiPlayer Mappack Test Client Client Crash Report " + TextBox1.Text + " | " + CoreMM.irc.Nickname
+        mail.Subject = "MultiPlayer Mappack Test Client Client Crash Report " + String.Join(" ", TextBox1.Lines) + " | " + CoreMM.irc.Nickname
         ' The user's description comes first, then a separator line, then the read-only error
         ' details.
         mail.Body = TextBox1.Text + vbNewLine + "-----------------------------------------" + vbNewLine + TextBox2.Text

@@ -145,10 +145,9 @@ Public Class PTC
                     r = yyy.ReadByte()
                     yyy.ReadByte()
                     ' The hidden ListView1 holds the 32 colour slots: items 0-7 blue, 8-15 green,
-                    ' 16-23 yellow and 24-31 red, matching the MakeQCol start values. The first
-                    ' file byte lands in the colour's R and SaveChanges writes R first, so the
-                    ' byte order survives a round trip.
-                    ListView1.Items.Add("         ").BackColor = Color.FromArgb(b, g, r)
+                    ' 16-23 yellow and 24-31 red, matching the MakeQCol start values. Each entry
+                    ' is stored blue, green, red, and SaveChanges writes it back in that order.
+                    ListView1.Items.Add("         ").BackColor = Color.FromArgb(r, g, b)
                 Next
             Catch
 
@@ -170,6 +169,8 @@ Public Class PTC
             Catch
                 MessageBox.Show("Cannot open palette file")
                 Me.Close()
+                ' Stops the save here, and Button1_Click shows the error in place of "Settings Saved!".
+                Throw
             End Try
 
             Try
@@ -178,16 +179,17 @@ Public Class PTC
                 ' the reader. Each entry ends in a zero pad byte.
                 xxx.Seek(864, SeekOrigin.Current)
                 For i = 0 To 31
-                    xxx.Write(ListView1.Items(i).BackColor.R)
-                    xxx.Write(ListView1.Items(i).BackColor.G)
                     xxx.Write(ListView1.Items(i).BackColor.B)
+                    xxx.Write(ListView1.Items(i).BackColor.G)
+                    xxx.Write(ListView1.Items(i).BackColor.R)
                     xxx.Write(CByte(0))
                 Next
             Catch
                 MessageBox.Show("Cannot write palette data")
+                Throw
+            Finally
+                xxx.Close()
             End Try
-
-            xxx.Close()
 
             ' Lets the form repaint between the 36 file writes.
             Application.DoEvents()

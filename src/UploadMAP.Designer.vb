@@ -93,7 +93,7 @@ Partial Class UploadMAP
         'Button1
         '
         Me.Button1.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.Button1.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Button1.DialogResult = System.Windows.Forms.DialogResult.None
         Me.Button1.FlatAppearance.BorderColor = System.Drawing.Color.DarkGoldenrod
         Me.Button1.FlatAppearance.CheckedBackColor = System.Drawing.Color.Yellow
         Me.Button1.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(0, Byte), Integer))
@@ -117,7 +117,7 @@ Partial Class UploadMAP
         'Button2
         '
         Me.Button2.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.Button2.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Button2.DialogResult = System.Windows.Forms.DialogResult.None
         Me.Button2.FlatAppearance.BorderColor = System.Drawing.Color.DarkGoldenrod
         Me.Button2.FlatAppearance.CheckedBackColor = System.Drawing.Color.Yellow
         Me.Button2.FlatAppearance.MouseDownBackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(128, Byte), Integer), CType(CType(0, Byte), Integer))

@@ -20,17 +20,21 @@ Public Class UploadMAP
         Dim process As New Process
         Dim processStartInfo As New ProcessStartInfo
         processStartInfo.FileName = "MLG.exe"
-        process.StartInfo.CreateNoWindow = True
-        process.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+        processStartInfo.CreateNoWindow = True
+        processStartInfo.WindowStyle = ProcessWindowStyle.Hidden
         process.StartInfo = processStartInfo
         process.Start()
-        ' This blocks until MLG.exe exits, and the registry list is read only after that.
-        process.WaitForExit()
+        ' The form goes on handling its messages while MLG.exe runs, so Timeout can tick and close
+        ' it, which aborts the upload. The registry list is read only after MLG.exe exits.
+        Do Until process.WaitForExit(100) OrElse IsDisposed
+            Application.DoEvents()
+        Loop
         process.Close()
-        Dim _list As Object = CoreMM.ReadList()
-        ' Contains on a string is a substring test, so "pack.zip" already counts as listed when
-        ' "bigpack.zip" is in the list.
-        If _list.Contains(safename) Then
+        If IsDisposed Then Exit Sub
+        Dim _list As String = CoreMM.ReadList()
+        ' The name counts as listed only as a whole line of the list, so "pack.zip" is not taken
+        ' for "bigpack.zip".
+        If _list.Contains(safename) AndAlso (vbNewLine & _list & vbNewLine).Contains(vbNewLine & safename & vbNewLine) Then
             '' The Same Mapackpack has already been submitted. 
         Else
             My.Computer.FileSystem.WriteAllText("mappack.txt", _list & vbNewLine & safename, True)
@@ -49,6 +53,7 @@ Public Class UploadMAP
 
         Exit Sub
 ender:
+        Timeout.Stop()
         crash_handler()
     End Sub
     Sub crash_handler()
@@ -111,6 +116,8 @@ ender:
 
         Exit Sub
 ender:
+        ' Aborting frees the connection that an unfinished request holds.
+        request?.Abort()
         ' This method is Shared, so it cannot call this form's crash_handler.
         CoreMM.crash_handler()
     End Sub
@@ -162,6 +169,8 @@ ender:
 
     Private Sub Timeout_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timeout.Tick
         MsgBox("Operation Has Taken To Long To Complete. Aborting...")
+        ' The OK handler disables the form, and a disabled form does not close.
+        Me.Enabled = True
         Me.Close()
 
     End Sub

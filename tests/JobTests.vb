@@ -37,6 +37,10 @@ Public Class JobTests
         Return data
     End Function
 
+    Sub Signal(name As String, pid As String)
+        Process.Start(New ProcessStartInfo("kill", "-" & name & " " & pid) With {.UseShellExecute = False}).WaitForExit()
+    End Sub
+
     Function OpenPtc() As Mappack_Tester.PTC
         OnUi(Sub() Application.OpenForms.OfType(Of Mappack_Tester.PTC).ToList().ForEach(Sub(f) f.Close()))
         Click(core.Button2)
@@ -75,6 +79,10 @@ Public Class JobTests
             Assert.Equal("old.zip,new.zip", Items())
             irc.WaitFor("PRIVMSG #main :ReFresHMPNP20")
         End Using
+        ' The next upload is not kept waiting for a connection that the last one still holds.
+        Dim watch = Stopwatch.StartNew()
+        Assert.Equal(Upload("newer.zip"), File.ReadAllBytes(www & "newer.zip"))
+        Assert.InRange(watch.Elapsed.TotalSeconds, 0, 30)
     End Sub
 
     <Fact>
@@ -86,10 +94,38 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Sub UploadThatTakesTooLongIsAborted()
+        Dim zip = Path.Combine(Path.GetTempPath(), "slow.zip")
+        File.WriteAllText(zip, "slow")
+        File.Delete(www & "slow.zip")
+        Click(core.Button1)
+        Dim form = Find(Of Mappack_Tester.UploadMAP)()
+        Click(form.Button1)
+        Browse(zip)
+        Until(Function() OnUi(Function() form.TextBox1.Text = zip))
+        OnUi(Sub() form.Timeout.Interval = 1000)
+        ' The web server stops answering, so MLG.exe waits on it.
+        Dim server = File.ReadAllText(Run & "www.pid").Trim()
+        Signal("STOP", server)
+        Try
+            Click(form.OK_Button)
+            Assert.Equal("Operation Has Taken To Long To Complete. Aborting...", Dialog("OK"))
+            Until(Function() OnUi(Function() form.IsDisposed))
+        Finally
+            Signal("CONT", server)
+        End Try
+        Threading.Thread.Sleep(2000)
+        Assert.False(File.Exists(www & "slow.zip"))
+    End Sub
+
+    <Fact>
     Sub CleanServerStoresRestoreLevelsAndCoreMMGoesOn()
-        File.WriteAllText(www & "mappack.txt", "some.zip")
-        Click(core.Button4)
-        Until(Function() File.ReadAllText(www & "mappack.txt") = "Restore Levels")
+        ' More cleans than a host's two connections: each frees its own.
+        For attempt = 1 To 3
+            File.WriteAllText(www & "mappack.txt", "some.zip")
+            Click(core.Button4)
+            Until(Function() File.ReadAllText(www & "mappack.txt") = "Restore Levels")
+        Next
         Click(core.Button3)
         Until(Function() Items() = "Restore Levels")
     End Sub
@@ -117,13 +153,15 @@ Public Class JobTests
         Until(Function() OnUi(Function() ptc.Blue.BackColor.ToArgb() = blue.ToArgb()))
         Click(ptc.Red)
         Dialog("OK", Sub(box) ptc.ColorDialog1.Color = red)
+        Until(Function() OnUi(Function() ptc.Red.BackColor.ToArgb() = red.ToArgb()))
         Click(ptc.Button1)
         Assert.Equal("Settings Saved!", Dialog("OK"))
         For Each s In Suffixes
             Dim expected = CType(before.Clone(), Byte())
             For entry = 0 To 7
-                Array.Copy({blue.R, blue.G, blue.B, CByte(0)}, 0, expected, 864 + 4 * entry, 4)
-                Array.Copy({red.R, red.G, red.B, CByte(0)}, 0, expected, 864 + 4 * (24 + entry), 4)
+                ' Each entry is stored blue, green, red.
+                Array.Copy({blue.B, blue.G, blue.R, CByte(0)}, 0, expected, 864 + 4 * entry, 4)
+                Array.Copy({red.B, red.G, red.R, CByte(0)}, 0, expected, 864 + 4 * (24 + entry), 4)
             Next
             Assert.Equal(expected, Palette(s))
         Next
@@ -155,11 +193,8 @@ Public Class JobTests
         Try
             OnUi(Sub() ptc.CheckBox1.Checked = True)
             Click(ptc.Button1)
-            Dim said As New List(Of String)
-            Do
-                said.Add(Dialog("OK"))
-            Loop Until said.Last() = "Settings Saved!"
-            Assert.Contains("Cannot open palette file", said)
+            Assert.Equal("Cannot open palette file", Dialog("OK"))
+            Assert.StartsWith("It appears something went wrong.", Dialog("OK"))
         Finally
             File.Move(game & "pal0-z.away", game & "data/pal0-z.dat")
         End Try
@@ -192,10 +227,12 @@ Public Class JobTests
 
     <Fact>
     Sub SendMailsTheCrashReportOfAnUploadWithNoFile()
+        File.WriteAllText(www & "mappack.txt", "kept.zip")
         Dim before = Directory.GetFiles(Run & "mail")
         Dim output = Child(Environment.CurrentDirectory, "crash")
         Assert.Contains("ERROR REPORT INFORMATION", output)
         Assert.Contains("Thank You, The Application will now restart.", output)
+        Assert.Equal("kept.zip", File.ReadAllText(www & "mappack.txt"))
         Dim mail = File.ReadAllText(Directory.GetFiles(Run & "mail").Except(before).Single())
         Assert.Contains("Subject: MultiPlayer Mappack Test Client Client Crash Report Upload broke | " & Environment.UserName, mail)
         Assert.Contains("Upload broke" & vbCrLf & "-----------------------------------------" & vbCrLf & "ERROR REPORT INFORMATION", mail)

@@ -15,11 +15,12 @@ Module WebServer
             Dim context = listener.GetContext()
             Try
                 Answer(context.Request, context.Response, folder)
+                context.Response.Close()
             Catch ex As Exception
+                ' Also where the client has gone: the connection is dropped with no answer.
                 Console.Error.WriteLine(ex)
-                context.Response.StatusCode = 500
+                context.Response.Abort()
             End Try
-            context.Response.Close()
         Loop
     End Sub
 
