@@ -33,7 +33,8 @@ Public Class UploadMAP
         If IsDisposed Then Exit Sub
         Dim _list As String = CoreMM.ReadList()
         ' The name counts as listed only as a whole line of the list, so "pack.zip" is not taken
-        ' for "bigpack.zip".
+        ' for "bigpack.zip". The first Contains throws where no file was picked, before anything
+        ' is posted, and the handler shows the crash report.
         If _list.Contains(safename) AndAlso (vbNewLine & _list & vbNewLine).Contains(vbNewLine & safename & vbNewLine) Then
             '' The Same Mapackpack has already been submitted. 
         Else
