@@ -27,7 +27,7 @@ Partial Class CS
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.CleanToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ExigtToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Clean = New System.Windows.Forms.NotifyIcon(Me.components)
         Me.ContextMenuStrip1.SuspendLayout()
         Me.SuspendLayout()
@@ -39,7 +39,7 @@ Partial Class CS
         '
         'ContextMenuStrip1
         '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CleanToolStripMenuItem, Me.ExigtToolStripMenuItem})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CleanToolStripMenuItem, Me.ExitToolStripMenuItem})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
         Me.ContextMenuStrip1.Size = New System.Drawing.Size(153, 70)
         '
@@ -49,11 +49,11 @@ Partial Class CS
         Me.CleanToolStripMenuItem.Size = New System.Drawing.Size(152, 22)
         Me.CleanToolStripMenuItem.Text = "Clean"
         '
-        'ExigtToolStripMenuItem
+        'ExitToolStripMenuItem
         '
-        Me.ExigtToolStripMenuItem.Name = "ExigtToolStripMenuItem"
-        Me.ExigtToolStripMenuItem.Size = New System.Drawing.Size(152, 22)
-        Me.ExigtToolStripMenuItem.Text = "Exigt"
+        Me.ExitToolStripMenuItem.Name = "ExitToolStripMenuItem"
+        Me.ExitToolStripMenuItem.Size = New System.Drawing.Size(152, 22)
+        Me.ExitToolStripMenuItem.Text = "Exigt"
         '
         'Clean
         '
@@ -80,6 +80,6 @@ Partial Class CS
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents CleanToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExigtToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Clean As System.Windows.Forms.NotifyIcon
 End Class

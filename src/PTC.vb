@@ -3,7 +3,7 @@ Public Class PTC
     Private isFirstPaint As Boolean = True
     Private pal As String()
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub PTC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo 1
         ' backup.dll is the restore archive read by extract. The relative path resolves against
         ' the current directory.
@@ -43,10 +43,10 @@ Public Class PTC
         zipFile = CType(file, String)
         folder = CType(pathto, String)
         Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(zipFile)
-            Dim file2 As Ionic.Zip.ZipEntry
-            For Each file2 In zip
+            Dim entry As Ionic.Zip.ZipEntry
+            For Each entry In zip
                 ' OverwriteSilently replaces files already in the target folder without asking.
-                file2.Extract(folder, Ionic.Zip.ExtractExistingFileAction.OverwriteSilently)
+                entry.Extract(folder, Ionic.Zip.ExtractExistingFileAction.OverwriteSilently)
             Next
         End Using
         Exit Sub
@@ -123,9 +123,9 @@ Public Class PTC
             ' This starts on Stream.Null, so if the palette cannot be opened the first ReadByte
             ' throws, the catch swallows it and the list stays empty. MakeQCol then fails its item
             ' index and shows the error box.
-            Dim yyy As BinaryReader = New BinaryReader(Stream.Null)
+            Dim reader As BinaryReader = New BinaryReader(Stream.Null)
             Try
-                yyy = New BinaryReader(File.Open(GameDir & "/data/pal0-0.dat", FileMode.Open))
+                reader = New BinaryReader(File.Open(GameDir & "/data/pal0-0.dat", FileMode.Open))
             Catch
             End Try
 
@@ -137,13 +137,13 @@ Public Class PTC
                 ' The stream has just been opened, so Current here is the file start. 864 bytes
                 ' are 216 four-byte entries, so the tribe colours start at entry 216 and take 32
                 ' entries (128 bytes).
-                yyy.BaseStream.Seek(864, SeekOrigin.Current)
+                reader.BaseStream.Seek(864, SeekOrigin.Current)
 
                 For i = 0 To 31
-                    b = yyy.ReadByte()
-                    g = yyy.ReadByte()
-                    r = yyy.ReadByte()
-                    yyy.ReadByte()
+                    b = reader.ReadByte()
+                    g = reader.ReadByte()
+                    r = reader.ReadByte()
+                    reader.ReadByte()
                     ' The hidden ListView1 holds the 32 colour slots: items 0-7 blue, 8-15 green,
                     ' 16-23 yellow and 24-31 red, matching the MakeQCol start values. Each entry
                     ' is stored blue, green, red, and SaveChanges writes it back in that order.
@@ -152,7 +152,7 @@ Public Class PTC
             Catch
 
             End Try
-            yyy.Close()
+            reader.Close()
             ListView1.EndUpdate()
         End If
 
@@ -161,11 +161,11 @@ Public Class PTC
     Private Sub SaveChanges()
         Dim GameDir As String = ""
         GameDir = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Bullfrog Productions Ltd\Populous: The Beginning", "InstallPath", "")
-        Dim xxx As BinaryWriter = New BinaryWriter(Stream.Null)
+        Dim writer As BinaryWriter = New BinaryWriter(Stream.Null)
         Dim n As Integer
         For n = 0 To pal.Length - 1
             Try
-                xxx = New BinaryWriter(File.Open(GameDir & "/data/pal0-" & pal(n) & ".dat", FileMode.Open, FileAccess.ReadWrite))
+                writer = New BinaryWriter(File.Open(GameDir & "/data/pal0-" & pal(n) & ".dat", FileMode.Open, FileAccess.ReadWrite))
             Catch
                 MessageBox.Show("Cannot open palette file")
                 Me.Close()
@@ -177,18 +177,18 @@ Public Class PTC
                 Dim i As Integer
                 ' Each file is opened fresh, so this seeks 864 bytes from the start, the same as
                 ' the reader. Each entry ends in a zero pad byte.
-                xxx.Seek(864, SeekOrigin.Current)
+                writer.Seek(864, SeekOrigin.Current)
                 For i = 0 To 31
-                    xxx.Write(ListView1.Items(i).BackColor.B)
-                    xxx.Write(ListView1.Items(i).BackColor.G)
-                    xxx.Write(ListView1.Items(i).BackColor.R)
-                    xxx.Write(CByte(0))
+                    writer.Write(ListView1.Items(i).BackColor.B)
+                    writer.Write(ListView1.Items(i).BackColor.G)
+                    writer.Write(ListView1.Items(i).BackColor.R)
+                    writer.Write(CByte(0))
                 Next
             Catch
                 MessageBox.Show("Cannot write palette data")
                 Throw
             Finally
-                xxx.Close()
+                writer.Close()
             End Try
 
             ' Lets the form repaint between the 36 file writes.
@@ -315,9 +315,9 @@ errhandler:
         GameDir = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Bullfrog Productions Ltd\Populous: The Beginning", "InstallPath", "")
         ' Yes starts D3DPopTB.exe and No starts PopTB.exe, and both get the /allres argument.
         If MessageBox.Show("Would You Like To Launch In Hardware?", "Launch Options", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-            Dim canvass = New AlexProcess(Process.Start(GameDir & "/D3DPopTB.exe", "/allres"))
+            Dim game = New AlexProcess(Process.Start(GameDir & "/D3DPopTB.exe", "/allres"))
         Else
-            Dim canvass = New AlexProcess(Process.Start(GameDir & "/PopTB.exe", "/allres"))
+            Dim game = New AlexProcess(Process.Start(GameDir & "/PopTB.exe", "/allres"))
         End If
         Exit Sub
 errhandler:
