@@ -9,8 +9,7 @@ Public Class CS
     ''' <summary>
     ''' Posts the file as one multipart/form-data part under the field name "uploaded_file".
     ''' </summary>
-    Private Shared Sub upload(path, site)
-        Dim filePath As String = path, url As String = site
+    Private Shared Sub upload(ByVal filePath As String, ByVal url As String)
         ' A random file name serves as the boundary, a string unlikely to occur inside the file
         ' bytes.
         Dim boundary = System.IO.Path.GetRandomFileName()

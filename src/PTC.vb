@@ -35,13 +35,8 @@ Public Class PTC
         MsgBox("It appears something went wrong. Give this info to sam. err num: " & Err.Number & " Description: " & Err.Description, MsgBoxStyle.Critical)
     End Sub
 
-    Public Sub extract(ByVal file, ByVal pathto)
+    Public Sub extract(ByVal zipFile As String, ByVal folder As String)
         On Error GoTo 1
-        Dim GameDir As String = ""
-        GameDir = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Bullfrog Productions Ltd\Populous: The Beginning", "InstallPath", "")
-        Dim zipFile, folder As String
-        zipFile = CType(file, String)
-        folder = CType(pathto, String)
         Using zip As Ionic.Zip.ZipFile = Ionic.Zip.ZipFile.Read(zipFile)
             Dim entry As Ionic.Zip.ZipEntry
             For Each entry In zip
@@ -96,9 +91,9 @@ Public Class PTC
         On Error GoTo 1
         Dim n As Byte, r As Integer, g As Integer, b As Integer
         For n = StartAt To StartAt + 7
-            r = Convert.ToInt32(c.R)
-            g = Convert.ToInt32(c.G)
-            b = Convert.ToInt32(c.B)
+            r = c.R
+            g = c.G
+            b = c.B
             If (r > 255) Then r = 255
             If (g > 255) Then g = 255
             If (b > 255) Then b = 255

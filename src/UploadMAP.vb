@@ -4,7 +4,6 @@ Imports System.Text
 Imports Meebey.SmartIrc4net
 
 Public Class UploadMAP
-    Dim filename As Object
     Dim os As OperatingSystem = Environment.OSVersion
     Dim safename As Object
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
@@ -36,7 +35,7 @@ Public Class UploadMAP
         ' for "bigpack.zip". The first Contains throws where no file was picked, before anything
         ' is posted, and the handler shows the crash report.
         If _list.Contains(safename) AndAlso (vbNewLine & _list & vbNewLine).Contains(vbNewLine & safename & vbNewLine) Then
-            '' The Same Mapackpack has already been submitted. 
+            '' The Same Mappack has already been submitted. 
         Else
             My.Computer.FileSystem.WriteAllText("mappack.txt", _list & vbNewLine & safename, True)
             upload("mappack.txt", "http://mappacks.example/releases/Mappack_Tester/Data/Isubmit.php")
@@ -62,7 +61,7 @@ ender:
         Hide()
         Crash.TextBox2.Text = "ERROR REPORT INFORMATION: " & vbNewLine & vbNewLine & Err.Description & vbNewLine & vbNewLine & "Operating System Detaiils" & vbNewLine & "64 Bit Operating System: ERROR" & vbNewLine & "OS Version: " & os.Version.ToString & vbNewLine & "OS Platoform: " & os.Platform.ToString & vbNewLine & "OS SP: " & os.ServicePack.ToString & vbNewLine & "OS Version String: " & os.VersionString.ToString & vbNewLine & vbNewLine & "CRASH REPORT INFORMATION" & vbNewLine & vbNewLine & Err.GetException.ToString
     End Sub
-    Private Shared Sub upload(ByVal path As Object, ByVal site As Object)
+    Private Shared Sub upload(ByVal path As String, ByVal site As String)
         On Error GoTo ender
      
            
@@ -74,14 +73,12 @@ ender:
         Dim endBoundaryBytes As Byte()
         Dim fileData As Byte()
 
-        Dim _path As String = path
-        Dim _site As String = site
         boundary = System.IO.Path.GetRandomFileName()
 
         message = New StringBuilder()
         message.AppendLine(String.Concat("--", boundary))
         message.Append("Content-Disposition: form-data; name=""uploaded_file"";")
-        message.AppendFormat("filename=""{0}""", System.IO.Path.GetFileName(_path))
+        message.AppendFormat("filename=""{0}""", System.IO.Path.GetFileName(path))
         message.AppendLine()
         message.AppendLine("Content-Type: application/octet-stream")
         ' The blank line separates the part headers from the raw file bytes.
@@ -92,7 +89,7 @@ ender:
         ' The leading CRLF ends the file bytes, and the trailing "--" marks this as the last part.
         endBoundaryBytes = System.Text.Encoding.ASCII.GetBytes(String.Concat(ControlChars.CrLf, "--", boundary, "--", ControlChars.CrLf))
 
-        request = DirectCast(WebRequest.Create(_site), HttpWebRequest)
+        request = DirectCast(WebRequest.Create(site), HttpWebRequest)
 
 
         request.ContentType = String.Concat("multipart/form-data; boundary=", boundary)
@@ -100,13 +97,13 @@ ender:
         ' so non-ASCII file names are counted correctly. Example: a 150-byte header, a 1000-byte
         ' zip and a 20-byte closing boundary (12-character boundary plus 8 characters of CRLF and
         ' dashes) give 1170.
-        request.ContentLength = bytes.Length + (New System.IO.FileInfo(_path)).Length + endBoundaryBytes.Length
+        request.ContentLength = bytes.Length + (New System.IO.FileInfo(path)).Length + endBoundaryBytes.Length
 
         request.Method = "POST"
 
         requestStream = request.GetRequestStream()
         requestStream.Write(bytes, 0, bytes.Length)
-        fileData = My.Computer.FileSystem.ReadAllBytes(_path)
+        fileData = My.Computer.FileSystem.ReadAllBytes(path)
         requestStream.Write(fileData, 0, fileData.Length)
         requestStream.Write(endBoundaryBytes, 0, endBoundaryBytes.Length)
         requestStream.Close()
